@@ -25,8 +25,7 @@ Public NotInheritable Class AboutBox1
   Public Sub GetTime()
     Dim currentTime As New SYSTEMTIME()
     GetSystemTime(currentTime)
-    ' Minutes are not zero-padded, so 9:05 shows as "9:5".
-    MsgBox("Current Time: " & currentTime.wHour.ToString & ":" & currentTime.wMinute.ToString)
+    MsgBox("Current Time: " & currentTime.wHour.ToString & ":" & currentTime.wMinute.ToString("00"))
   End Sub
   Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
     Dim Outputvar As MsgBoxResult
