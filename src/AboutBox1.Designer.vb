@@ -28,6 +28,7 @@ Partial Class AboutBox1
     '
     'Timer1
     '
+    Me.Timer1.Enabled = True
     Me.Timer1.Interval = 1000
     '
     'AboutBox1
